@@ -122,7 +122,9 @@ Namespace Mono.WebKit
                     _Page.LoadFinished = CType([Delegate].Remove(_Page.LoadFinished, CType(args(0), [Delegate])), LoadFinishedEventHandler)
                 Case "Go" : Go(CStr(args(0)))
                 Case "get_Url" : Return _Page.Url
-                Case "get_Body" : Return Wrap(_Page.Doc.DocumentNode.SelectSingleNode("//body"))
+                Case "get_Body"
+                    ' A page with no body tag, such as a saved table, is all body, as in IE.
+                    Return Wrap(If(_Page.Doc.DocumentNode.SelectSingleNode("//body"), _Page.Doc.DocumentNode))
                 Case "get_DocumentElement" : Return Wrap(_Page.Doc.DocumentNode.SelectSingleNode("/html"))
                 Case "GetElementById" : Return Wrap(_Page.Doc.GetElementbyId(CStr(args(0))))
                 Case "GetElementsByTagName" : Return WrapAll(_Node.Descendants(CStr(args(0)).ToLower()))
