@@ -203,15 +203,22 @@ Namespace Mono.WebKit
         End Function
 
         Private Shared Sub Finish(ByVal page As Page, ByVal doc As HtmlDocument, ByVal url As String)
-            If page.LoadFinished IsNot Nothing Then page.LoadFinished(page, New LoadFinishedEventArgs(url))
-            If page.Doc IsNot doc Then Return
+            ' The page shows whatever its handlers did, as in a browser.
+            Try
+                If page.LoadFinished IsNot Nothing Then page.LoadFinished(page, New LoadFinishedEventArgs(url))
+            Finally
+                If page.Doc Is doc Then Show(page)
+            End Try
+        End Sub
+
+        Private Shared Sub Show(ByVal page As Page)
             If page.View Is Nothing Then
                 page.View = New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Vertical, .Dock = DockStyle.Fill}
                 page.Control.Controls.Add(page.View)
             End If
             Dim text As New StringBuilder
-            Show(doc.DocumentNode, text)
-            page.View.Text = RegularExpressions.Regex.Replace(text.ToString(), "(\s*\r\n)+", vbCrLf).Trim()
+            Show(page.Doc.DocumentNode, text)
+            page.View.Text = RegularExpressions.Regex.Replace(text.ToString(), "\s*\n\s*", vbCrLf).Trim()
         End Sub
 
         ''' <summary>
