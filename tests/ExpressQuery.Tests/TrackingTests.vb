@@ -11,8 +11,9 @@ Public Class TrackingTests
     <Fact>
     Public Sub ZtoSavesTheRecordsTableWithoutMouseHandlers()
         Using f As frmMain = Start()
-            Dim page As HtmlDocument = Track(f, "123456789013", f.lbCo14, "已签收")
+            Track(f, "123456789013", f.lbCo14, "已签收")
             Assert.EndsWith("Current.html", f.WebBrowser1.Url.LocalPath)
+            Assert.Contains("已签收", f.WebBrowser1.Document.Body.InnerHtml)
             Dim saved As String = File.ReadAllText(_Current)
             Assert.StartsWith("<table", saved)
             Assert.Contains("已签收", saved)
@@ -46,7 +47,8 @@ Public Class TrackingTests
     <InlineData("123456789012", "lbCo13", "trackNbrs=123456789012")>
     Public Sub FilledFormIsSubmittedAndTheResultLoads(ByVal number As String, ByVal link As String, ByVal query As String)
         Using f As frmMain = Start()
-            Track(f, number, CType(f.Controls(link), LinkLabel), "已签收")
+            Dim page As HtmlDocument = Track(f, number, CType(f.Controls(link), LinkLabel), "已签收")
+            Assert.Contains("已签收", page.Body.InnerHtml)
             Assert.Contains(query, f.WebBrowser1.Url.Query)
         End Using
     End Sub
@@ -66,6 +68,7 @@ Public Class TrackingTests
     Public Sub NumberInTheAddressShowsTheRecords()
         Using f As frmMain = Start()
             Dim page As HtmlDocument = Track(f, "50123456", f.lbCo04, "已签收")
+            Assert.Contains("已签收", page.Body.InnerHtml)
             Assert.Contains("hwbh=50123456", f.WebBrowser1.Url.Query)
         End Using
     End Sub
