@@ -102,30 +102,21 @@ Namespace Mono.WebKit
 
         Private Function Answer(ByVal name As String, ByVal args As Object()) As Object
             If _Items IsNot Nothing Then
-                Select Case name
-                    Case "GetEnumerator" : Return _Items.GetEnumerator()
-                    Case "get_Count" : Return _Items.Count
-                    Case "get_Item" : Return _Items(CInt(args(0)))
-                End Select
-                Return Nothing
+                Return If(name = "GetEnumerator", _Items.GetEnumerator(), Nothing)
             End If
             Select Case name
                 Case "Load"
                     _Page.Control = Control.FromHandle(CType(args(0), IntPtr))
                     Return True
-                Case "get_Initialized" : Return _Page.Control IsNot Nothing
                 Case "get_Navigation", "get_Window" : Return GetTransparentProxy()
                 Case "get_Document" : Return Wrap(_Page.Doc.DocumentNode)
                 Case "add_LoadFinished"
                     _Page.LoadFinished = CType([Delegate].Combine(_Page.LoadFinished, CType(args(0), [Delegate])), LoadFinishedEventHandler)
-                Case "remove_LoadFinished"
-                    _Page.LoadFinished = CType([Delegate].Remove(_Page.LoadFinished, CType(args(0), [Delegate])), LoadFinishedEventHandler)
                 Case "Go" : Go(CStr(args(0)))
                 Case "get_Url" : Return _Page.Url
                 Case "get_Body"
                     ' A page with no body tag, such as a saved table, is all body, as in IE.
                     Return Wrap(If(_Page.Doc.DocumentNode.SelectSingleNode("//body"), _Page.Doc.DocumentNode))
-                Case "get_DocumentElement" : Return Wrap(_Page.Doc.DocumentNode.SelectSingleNode("/html"))
                 Case "GetElementById" : Return Wrap(_Page.Doc.GetElementbyId(CStr(args(0))))
                 Case "GetElementsByTagName" : Return WrapAll(_Node.Descendants(CStr(args(0)).ToLower()))
                 Case "get_Owner"
@@ -137,18 +128,10 @@ Namespace Mono.WebKit
                 Case "InvokeScript"
                     If _Clicked IsNot Nothing AndAlso CStr(args(0)).Contains("click()") Then Submit(_Clicked)
                 Case "get_InnerHTML" : Return _Node.InnerHtml
-                Case "get_OuterHTML" : Return _Node.OuterHtml
-                Case "get_InnerText" : Return HtmlEntity.DeEntitize(_Node.InnerText)
-                Case "get_TagName", "get_LocalName" : Return _Node.Name.ToUpper()
                 Case "get_Style" : Return _Node.GetAttributeValue("style", "")
                 Case "set_Style" : _Node.SetAttributeValue("style", CStr(args(0)))
                 Case "GetAttribute" : Return _Node.GetAttributeValue(AttributeName(args(0)), "")
-                Case "HasAttribute" : Return _Node.Attributes.Contains(AttributeName(args(0)))
                 Case "SetAttribute" : _Node.SetAttributeValue(AttributeName(args(0)), CStr(args(1)))
-                Case "GetHashCode" : Return If(_Node Is Nothing, _Page.GetHashCode(), _Node.GetHashCode())
-                Case "Equals"
-                    Dim other As Engine = TryCast(If(args(0) Is Nothing OrElse Not RemotingServices.IsTransparentProxy(args(0)), Nothing, RemotingServices.GetRealProxy(args(0))), Engine)
-                    Return other IsNot Nothing AndAlso other._Page Is _Page AndAlso other._Node Is _Node
             End Select
             Return Nothing
         End Function
