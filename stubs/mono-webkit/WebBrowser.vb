@@ -151,13 +151,12 @@ Namespace Mono.WebKit
             If String.IsNullOrEmpty(url) Then Return
             Dim html As String
             Try
-                If url.StartsWith("http:", StringComparison.OrdinalIgnoreCase) OrElse url.StartsWith("https:", StringComparison.OrdinalIgnoreCase) Then
+                If url.StartsWith("http", StringComparison.OrdinalIgnoreCase) Then
                     Using client As New WebClient
                         Dim data As Byte() = client.DownloadData(url)
                         html = Charset(client.ResponseHeaders("Content-Type"), data).GetString(data)
                     End Using
                 Else
-                    If url.StartsWith("file:", StringComparison.OrdinalIgnoreCase) Then url = New Uri(url).LocalPath
                     Dim data As Byte() = File.ReadAllBytes(url)
                     html = New StreamReader(New MemoryStream(data), Charset(Nothing, data)).ReadToEnd()
                 End If
