@@ -7,7 +7,8 @@ set -e
 cd "$(dirname "$0")"
 need=""
 command -v mono >/dev/null || need="$need mono-complete"
-command -v xvfb-run >/dev/null || need="$need xvfb xauth"
+command -v Xvfb >/dev/null || need="$need xvfb"
+command -v xdpyinfo >/dev/null || need="$need x11-utils"
 command -v mariadbd >/dev/null || need="$need mariadb-server"
 if [ -n "$need" ]; then
   apt-get update -qq
@@ -20,10 +21,15 @@ dotnet build -nologo -v q tests/ExpressQuery.Tests
 cp stubs/mono-webkit/bin/Debug/net48/*.dll src/bin/Debug/net48/
 port=${WEBSITES_PORT:-8765}
 mono stubs/websites/bin/Debug/net48/websites.exe "$port" &
-trap 'kill $!' EXIT
+trap 'kill $(jobs -p)' EXIT
 export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all http_proxy=http://127.0.0.1:$port
 if [ "$1" = test ]; then
-  xvfb-run -a dotnet test --no-build tests/ExpressQuery.Tests
+  # The tests' own X display, used once it listens.
+  n=99
+  while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
+  Xvfb :$n -screen 0 1024x768x24 -nolisten tcp >/dev/null 2>&1 &
+  until xdpyinfo -display :$n >/dev/null 2>&1; do sleep 0.1; done
+  DISPLAY=:$n dotnet test --no-build tests/ExpressQuery.Tests
 else
   mono src/bin/Debug/net48/ExpressQuery.exe
 fi
