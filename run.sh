@@ -8,6 +8,7 @@ cd "$(dirname "$0")"
 need=""
 command -v mono >/dev/null || need="$need mono-complete"
 command -v Xvfb >/dev/null || need="$need xvfb"
+command -v xauth >/dev/null || need="$need xauth"
 command -v xdpyinfo >/dev/null || need="$need x11-utils"
 command -v mariadbd >/dev/null || need="$need mariadb-server"
 if [ -n "$need" ]; then
@@ -24,7 +25,7 @@ mono stubs/websites/bin/Debug/net48/websites.exe "$port" &
 trap 'kill $(jobs -p)' EXIT
 export MONO_BROWSER_ENGINE=webkit MONO_IOMAP=all http_proxy=http://127.0.0.1:$port
 if [ "$1" = test ]; then
-  # The tests' own X display, used once it listens.
+  # The tests' own X display, used once it answers.
   n=99
   while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
   Xvfb :$n -screen 0 1024x768x24 -nolisten tcp >/dev/null 2>&1 &
