@@ -29,7 +29,7 @@ if [ "$1" = test ]; then
   n=99
   while [ -e /tmp/.X$n-lock ]; do n=$((n + 1)); done
   Xvfb :$n -screen 0 1024x768x24 -nolisten tcp >/dev/null 2>&1 &
-  until xdpyinfo -display :$n >/dev/null 2>&1; do sleep 0.1; done
+  for i in $(seq 100); do xdpyinfo -display :$n >/dev/null 2>&1 && break; sleep 0.1; done
   DISPLAY=:$n dotnet test --no-build tests/ExpressQuery.Tests
 else
   mono src/bin/Debug/net48/ExpressQuery.exe

@@ -53,11 +53,9 @@ Module Program
         For Each site As String() In Lines("sites.txt")
             If Not address.Equals(site(1), StringComparison.OrdinalIgnoreCase) Then Continue For
             Dim form As String = site(5)
-            For Each name As String In site(2).Split(","c)
-                Dim number As String = fields(name)
-                Dim rows As String = String.Concat(Lines("parcels.txt").Where(Function(p) p(0) = site(0) AndAlso p(1) = number).Select(Function(p) String.Format(If(site(4) = "", "<tr><td>{0}</td><td>{1}</td><td>{2}</td></tr>", site(4)), p(2), p(3), p(4))))
-                If rows <> "" Then Return Page(String.Format(site(3), rows, HttpUtility.HtmlEncode(number), form))
-            Next
+            Dim number As String = fields(site(2))
+            Dim rows As String = String.Concat(Lines("parcels.txt").Where(Function(p) p(0) = site(0) AndAlso p(1) = number).Select(Function(p) String.Format(If(site(4) = "", "<tr><td>{0}</td><td>{1}</td><td>{2}</td></tr>", site(4)), p(2), p(3), p(4))))
+            If rows <> "" Then Return Page(String.Format(site(3), rows, HttpUtility.HtmlEncode(number), form))
             Return Page(form)
         Next
         Return Nothing
