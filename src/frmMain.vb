@@ -297,6 +297,8 @@ Public Class frmMain
         Select Case _CurrentCo
 
             Case EXPRESS_CO.邮政特快专递EMS
+                ' The result page that the form brings back has no form, and is left as it is.
+                If WebBrowser1.Document.GetElementById("mailNum") Is Nothing Then Exit Select
 
                 allForm = Me.WebBrowser1.Document.GetElementsByTagName("td")
                 For Each currentElement In allForm
@@ -314,6 +316,7 @@ Public Class frmMain
                 WebBrowser1.Document.GetElementById("muMailNum").SetAttribute("value", strCode)
 
             Case EXPRESS_CO.佳怡物流
+                If WebBrowser1.Document.GetElementById("OrderNo") Is Nothing Then Exit Select
                 WebBrowser1.Document.Window.ScrollTo(400, 220)
                 WebBrowser1.Document.GetElementById("OrderNo").SetAttribute("value", strCode)
 
@@ -336,12 +339,14 @@ Public Class frmMain
 
 
             Case EXPRESS_CO.佳吉快运
+                If WebBrowser1.Document.GetElementById("CargoID") Is Nothing Then Exit Select
                 WebBrowser1.Document.Window.ScrollTo(250, 150)
                 WebBrowser1.Document.GetElementById("CargoID").SetAttribute("value", strCode)
 
             Case EXPRESS_CO.圆通快递
                 ' Setting target to _self keeps the result in WebBrowser1, so it raises this
-                ' handler instead of opening another window.
+                ' handler instead of opening another window. The result page has no form.
+                If WebBrowser1.Document.GetElementById("mail3") Is Nothing Then Exit Select
                 WebBrowser1.Document.GetElementById("mail3").SetAttribute("target", "_self")
                 WebBrowser1.Document.Window.ScrollTo(210, 300)
                 WebBrowser1.Document.GetElementById("NumberText").SetAttribute("value", strCode)
@@ -415,7 +420,8 @@ Public Class frmMain
 
             Case EXPRESS_CO.申通快递
                 ' A page holding VerifyCode.aspx is handled as the form or the result. Any other
-                ' page is taken as the entry page, and Button1 is clicked to move on.
+                ' web page is taken as the entry page, and Button1 is clicked to move on; the saved
+                ' table, loaded from the file, is left as it is.
                 strFind = InStr(strHtml, "VerifyCode.aspx", CompareMethod.Text)
                 If strFind > 0 Then
                     strFind = InStr(strHtml, "您当前的位置", CompareMethod.Text)
@@ -432,7 +438,7 @@ Public Class frmMain
                         WebBrowser1.Document.GetElementById("wen").SetAttribute("value", strCode)
                     End If
 
-                Else
+                ElseIf Not e.Url.IsFile Then
                     WebBrowser1.Document.GetElementById("Button1").InvokeMember("click")
                 End If
 
@@ -628,7 +634,7 @@ Public Class frmMain
     End Sub
 
     Private Sub WebBrowser2_DocumentCompleted(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles WebBrowser2.DocumentCompleted
-        Me.WebBrowser2.Document.Body.Style = "BorderStyle:none"
+        Me.WebBrowser2.Document.Body.Style = "border-style:none"
     End Sub
 
     ''' <summary>
@@ -674,9 +680,9 @@ Public Class frmMain
     Private Sub bLook_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bLook.Click
         Dim url As String
         ' Item(1) is the Name column of the area query. The search text is the top-level area, the
-        ' third-level area, the chosen courier and 电话; the middle level is left out. A list with
-        ' no selection has SelectedIndex -1, and the lookup then throws.
-        url = (CType(Me.ComboBoxArea1.Items.Item(Me.ComboBoxArea1.SelectedIndex), System.Data.DataRowView).Item(1)) & " " & (CType(Me.ComboBoxArea3.Items.Item(Me.ComboBoxArea3.SelectedIndex), System.Data.DataRowView).Item(1)) & " " & Me.ComboBoxCo.Items.Item(Me.ComboBoxCo.SelectedIndex) & " 电话"
+        ' third-level area (empty when the second level has none), the chosen courier and 电话;
+        ' the middle level is left out.
+        url = (CType(Me.ComboBoxArea1.Items.Item(Me.ComboBoxArea1.SelectedIndex), System.Data.DataRowView).Item(1)) & " " & Me.ComboBoxArea3.Text & " " & Me.ComboBoxCo.Items.Item(Me.ComboBoxCo.SelectedIndex) & " 电话"
         ' The query is percent-encoded from GB2312 bytes, not UTF-8.
         url = HttpUtility.UrlEncode(url, Encoding.GetEncoding("GB2312"))
         url = "http://www.baidu.com/s?wd=" & url

@@ -53,6 +53,16 @@ Module Helpers
         Return f.WebBrowser1.Document
     End Function
 
+    ''' <summary>
+    ''' The addresses of WebBrowser1's pages whose DocumentCompleted went through frmMain's own
+    ''' handler without an exception: this handler comes after it and runs only when it returned.
+    ''' </summary>
+    Function Completed(ByVal f As frmMain) As List(Of Uri)
+        Dim urls As New List(Of Uri)
+        AddHandler f.WebBrowser1.DocumentCompleted, Sub(sender, e) urls.Add(e.Url)
+        Return urls
+    End Function
+
     Function Names(ByVal list As ComboBox) As String()
         Return list.Items.Cast(Of DataRowView)().Select(Function(row) CStr(row("Name"))).ToArray()
     End Function

@@ -22,12 +22,18 @@ Public Class TrackingTests
     End Sub
 
     <Fact>
-    Public Sub StoSavesTheTableAndFillsItsNumber()
+    Public Sub StoFillsItsFormAndSavesTheResultTable()
         Using f As frmMain = Start()
+            Dim done As List(Of Uri) = Completed(f)
+            Track(f, "123456789099", f.lbCo15, "VerifyCode.aspx")
+            Assert.Equal("123456789099", f.WebBrowser1.Document.GetElementById("wen").GetAttribute("value"))
             Track(f, "123456789014", f.lbCo15, "已签收")
-            Wait(Function() f.WebBrowser1.Url.LocalPath.EndsWith("Current.html"))
-            Assert.Contains("VerifyCode.aspx", File.ReadAllText(_Current))
-            Assert.Equal("123456789014", f.WebBrowser1.Document.GetElementById("wen").GetAttribute("value"))
+            ' The saved table holds no VerifyCode.aspx and has no Button1.
+            Wait(Function() done.Any(Function(url) url.IsFile))
+            Assert.Contains(done, Function(url) url.IsFile)
+            Dim saved As String = File.ReadAllText(_Current)
+            Assert.StartsWith("<table", saved)
+            Assert.Contains("已签收", saved)
         End Using
     End Sub
 
@@ -50,6 +56,22 @@ Public Class TrackingTests
             Dim page As HtmlDocument = Track(f, number, CType(f.Controls(link), LinkLabel), "已签收")
             Assert.Contains("已签收", page.Body.InnerHtml)
             Assert.Contains(query, f.WebBrowser1.Url.Query)
+        End Using
+    End Sub
+
+    <Theory>
+    <InlineData("EA123456789CN", "lbCo01")>
+    <InlineData("20261201", "lbCo02")>
+    <InlineData("701234567", "lbCo06")>
+    <InlineData("1012345670", "lbCo07")>
+    Public Sub ResultOfTheFilledFormHasNoFormAndLoads(ByVal number As String, ByVal link As String)
+        Using f As frmMain = Start()
+            Dim done As List(Of Uri) = Completed(f)
+            Dim form As HtmlDocument = Track(f, number, CType(f.Controls(link), LinkLabel), "查询")
+            form.GetElementsByTagName("input").Cast(Of HtmlElement)().Last().InvokeMember("click")
+            Wait(Function() done.Any(Function(url) url.Query.Contains(number)))
+            Assert.Contains(done, Function(url) url.Query.Contains(number))
+            Assert.Contains("已签收", f.WebBrowser1.Document.Body.InnerHtml)
         End Using
     End Sub
 

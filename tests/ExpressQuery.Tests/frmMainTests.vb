@@ -86,7 +86,7 @@ Public Class frmMainTests
     Public Sub AdPaneLoadsWithoutBorder()
         Using f As frmMain = Start()
             Assert.Contains("AD1", f.WebBrowser2.Document.Body.InnerHtml)
-            Assert.Equal("BorderStyle:none", f.WebBrowser2.Document.Body.Style)
+            Assert.Equal("border-style:none", f.WebBrowser2.Document.Body.Style)
         End Using
     End Sub
 
@@ -98,6 +98,13 @@ Public Class frmMainTests
             ' 北京 东城区 邮政特快专递EMS 电话 in GB2312
             Assert.StartsWith("?wd=%b1%b1%be%a9+%b6%ab%b3%c7%c7%f8+%d3%ca%d5%fe%cc%d8%bf%ec%d7%a8%b5%ddEMS+%b5%e7%bb%b0", f.WebBrowser1.Url.Query, StringComparison.OrdinalIgnoreCase)
             Assert.Contains("010-65120000", f.WebBrowser1.Document.Body.InnerHtml)
+            ' 广东 / 东莞市 has no third level: the search leaves it out.
+            f.ComboBoxArea1.SelectedIndex = 3
+            f.ComboBoxArea2.SelectedIndex = 2
+            Assert.Empty(f.ComboBoxArea3.Items)
+            f.bLook.PerformClick()
+            Wait(Function() f.WebBrowser1.Url.Query.StartsWith("?wd=%b9%e3%b6%ab", StringComparison.OrdinalIgnoreCase))
+            Assert.StartsWith("?wd=%b9%e3%b6%ab++%d3%ca%d5%fe", f.WebBrowser1.Url.Query, StringComparison.OrdinalIgnoreCase)
         End Using
     End Sub
 End Class
