@@ -288,8 +288,6 @@ Public Class frmMain
         Dim currentElement As HtmlElement
 
         Dim intStart As Integer
-        Dim intEnd As Integer
-        Dim intLen As Integer
         Dim sw As StreamWriter
 
         Dim strCode As String = Me.tbCode.Text
