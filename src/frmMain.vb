@@ -283,7 +283,7 @@ Public Class frmMain
         Dim blExit As Boolean
         Dim strPath As String = _AppPath & "\Current.html"
         Dim strHtml As String = Me.WebBrowser1.Document.Body.InnerHtml
-        Dim strFind As Integer
+        Dim intFind As Integer
         Dim allForm As HtmlElementCollection
         Dim currentElement As HtmlElement
 
@@ -323,8 +323,8 @@ Public Class frmMain
                 ' When the text is found, the view scrolls to the result; otherwise the form is
                 ' showing and gets the number. DocumentCompleted fires for both pages, so both
                 ' branches are needed.
-                strFind = InStr(strHtml, "运单状态", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "运单状态", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(220, 500)
                 Else
                     WebBrowser1.Document.Window.ScrollTo(220, 120)
@@ -352,8 +352,8 @@ Public Class frmMain
             Case EXPRESS_CO.一邦速递
                 ' The marker starts with nine tab characters to match the page source exactly. Any
                 ' change in that indentation makes every load look like the form page.
-                strFind = InStr(strHtml, vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "追踪信息", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & vbTab & "追踪信息", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(220, 500)
                 Else
                     WebBrowser1.Document.Window.ScrollTo(500, 250)
@@ -365,8 +365,8 @@ Public Class frmMain
 
             Case EXPRESS_CO.CCES快递
 
-                strFind = InStr(strHtml, "扫描时间", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "扫描时间", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(0, 200)
                 Else
                     WebBrowser1.Document.Window.ScrollTo(0, 100)
@@ -377,8 +377,8 @@ Public Class frmMain
                 End If
 
             Case EXPRESS_CO.宅急送
-                strFind = InStr(strHtml, "货物跟踪信息", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "货物跟踪信息", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(200, 150)
                 Else
                     WebBrowser1.Document.Window.ScrollTo(320, 350)
@@ -388,8 +388,8 @@ Public Class frmMain
             Case EXPRESS_CO.安捷快递
 
             Case EXPRESS_CO.联邦快递
-                strFind = InStr(strHtml, "概要结果", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "概要结果", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(0, 120)
                 Else
                     WebBrowser1.Document.Window.ScrollTo(180, 350)
@@ -420,13 +420,13 @@ Public Class frmMain
                 ' A page holding VerifyCode.aspx is handled as the form or the result. Any other
                 ' web page is taken as the entry page, and Button1 is clicked to move on; the saved
                 ' table, loaded from the file, is left as it is.
-                strFind = InStr(strHtml, "VerifyCode.aspx", CompareMethod.Text)
-                If strFind > 0 Then
-                    strFind = InStr(strHtml, "您当前的位置", CompareMethod.Text)
-                    If strFind > 0 Then
-                        ' strFind is reused here as the start position, so the table taken is the
+                intFind = InStr(strHtml, "VerifyCode.aspx", CompareMethod.Text)
+                If intFind > 0 Then
+                    intFind = InStr(strHtml, "您当前的位置", CompareMethod.Text)
+                    If intFind > 0 Then
+                        ' intFind is reused here as the start position, so the table taken is the
                         ' first one after the location text.
-                        intStart = InStr(strFind, strHtml, "<table", CompareMethod.Text)
+                        intStart = InStr(intFind, strHtml, "<table", CompareMethod.Text)
                         strHtml = Mid$(strHtml, intStart, InStr(intStart, strHtml, "</table", CompareMethod.Text) - intStart)
                         ' Renaming href to h leaves the links as plain text, so a click cannot
                         ' navigate away from the saved result.
@@ -441,8 +441,8 @@ Public Class frmMain
                 End If
 
             Case EXPRESS_CO.顺丰快递
-                strFind = InStr(strHtml, "概要结果", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "概要结果", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(0, 120)
                 Else
                     WebBrowser1.Document.GetElementById("form").SetAttribute("target", "_self")
@@ -454,24 +454,24 @@ Public Class frmMain
 
 
             Case EXPRESS_CO.汇通快运
-                strFind = InStr(strHtml, "跟踪记录", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "跟踪记录", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(250, 350)
                 Else
                     WebBrowser1.Document.GetElementById("inputNumber").SetAttribute("value", strCode)
                 End If
 
             Case EXPRESS_CO.韵达快递
-                strFind = InStr(strHtml, "跟踪记录", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "跟踪记录", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(250, 350)
                 Else
                     WebBrowser1.Document.Window.ScrollTo(0, 350)
                 End If
 
             Case EXPRESS_CO.邮政平邮包裹
-                strFind = InStr(strHtml, "gkcx_17.gif", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "gkcx_17.gif", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(0, 350)
                 Else
                     WebBrowser1.Document.Window.ScrollTo(150, 50)
@@ -490,8 +490,8 @@ Public Class frmMain
                 End If
 
             Case EXPRESS_CO.中铁快递
-                strFind = InStr(strHtml, "温馨提示", CompareMethod.Text)
-                If strFind > 0 Then
+                intFind = InStr(strHtml, "温馨提示", CompareMethod.Text)
+                If intFind > 0 Then
                     WebBrowser1.Document.Window.ScrollTo(200, 0)
                 Else
                     WebBrowser1.Document.GetElementById("form_hwcx").SetAttribute("target", "_self")
