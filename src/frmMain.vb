@@ -284,7 +284,7 @@ Public Class frmMain
         Dim strPath As String = _AppPath & "\Current.html"
         Dim strHtml As String = Me.WebBrowser1.Document.Body.InnerHtml
         Dim intFind As Integer
-        Dim allForm As HtmlElementCollection
+        Dim allTd As HtmlElementCollection
         Dim currentElement As HtmlElement
 
         Dim intStart As Integer
@@ -298,8 +298,8 @@ Public Class frmMain
                 ' The result page that the form brings back has no form, and is left as it is.
                 If WebBrowser1.Document.GetElementById("mailNum") Is Nothing Then Exit Select
 
-                allForm = Me.WebBrowser1.Document.GetElementsByTagName("td")
-                For Each currentElement In allForm
+                allTd = Me.WebBrowser1.Document.GetElementsByTagName("td")
+                For Each currentElement In allTd
                     ' The DOM in this control reports the class attribute as className. Every td
                     ' before the first r-border cell is hidden; if there is no such cell, all td
                     ' cells are hidden.
