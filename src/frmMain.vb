@@ -639,7 +639,7 @@ Public Class frmMain
     ''' Top-level AreaIDs have 4 characters. Each child has its parent's AreaID as a prefix plus 2
     ''' more characters. For example, parent 1101 selects AreaIDs of length 6 that start with 1101.
     ''' </summary>
-    Private Sub BindArea(ByVal ComboBox1 As ComboBox, Optional ByVal strAreaID As String = Nothing)
+    Private Sub BindArea(ByVal ComboBoxArea As ComboBox, Optional ByVal strAreaID As String = Nothing)
         Dim strSql As String
         ' Comparing a String with Nothing by = is also true for an empty string, so "" loads the
         ' top level too.
@@ -654,9 +654,9 @@ Public Class frmMain
             ' DisplayMember and ValueMember are set before DataSource because assigning DataSource
             ' raises SelectedIndexChanged. The cascade then reads SelectedValue, which must
             ' already be the AreaID.
-            ComboBox1.DisplayMember = "Name"
-            ComboBox1.ValueMember = "AreaID"
-            ComboBox1.DataSource = dt
+            ComboBoxArea.DisplayMember = "Name"
+            ComboBoxArea.ValueMember = "AreaID"
+            ComboBoxArea.DataSource = dt
         Catch ex As Exception
             ' Any failure to read areas disables the whole phone lookup; tracking stays usable.
             Me.ComboBoxCo.Enabled = False
