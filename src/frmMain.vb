@@ -268,8 +268,8 @@ Public Class frmMain
     End Sub
 
     Private Sub 申通_点击()
-        Dim WB As HtmlDocument = WebBrowser1.Document
-        WB.GetElementById("Button1").InvokeMember("click")
+        Dim doc As HtmlDocument = WebBrowser1.Document
+        doc.GetElementById("Button1").InvokeMember("click")
     End Sub
     ''' <summary>
     ''' 给定文档读取完毕事件，定位、去多余信息、自动填单号、保存文档，重复文档读取完毕并加载保存的文档
